@@ -26,7 +26,7 @@ Public Class SSDTool
 
     ' The first two characters are the drive letter and colon, so "C:\" gives "C:". GetCache
     ' answers -1 on error, which hides the label.
-    blnWriteCache = Cache.GetCache(cboDrives.Text.Substring(0, 2))
+    blnWriteCache = Cache.GetCache(Strings.Left(cboDrives.Text, 2))
     Select Case blnWriteCache
       Case -1 'Error
         lblCache.Visible = False
@@ -50,7 +50,7 @@ Public Class SSDTool
     Dim lngResult As Long
     Dim blnAligned As Boolean
 
-    lngResult = Alignment.GetAlignment(cboDrives.Text.Substring(0, 2))
+    lngResult = Alignment.GetAlignment(Strings.Left(cboDrives.Text, 2))
     ' Zero means no offset was read, so the label stays hidden.
     If lngResult = 0 Then
       lblAlignment.Visible = False
