@@ -33,13 +33,19 @@ Module Trim
         bigint = (dif.AvailableFreeSpace - 209715200)
         If bigint < 1 Then 'if less than 200mb available, bailout
           MsgBox("This tool can only trim drives with more than 200mb of free space", MsgBoxStyle.Exclamation, "Insufficient free disk space")
+          Err_Creating_Trim_File = True
         Else 'OK, all is good.
-          fhTempFile.SetLength(bigint) 'Set the file size to be whole freespace (less 200mb)
+          Try
+            fhTempFile.SetLength(bigint) 'Set the file size to be whole freespace (less 200mb)
+          Catch
+            MsgBox(Err.Number.ToString & ": " & Err.Description, MsgBoxStyle.Exclamation, "Unknown Error")
+            Err_Creating_Trim_File = True
+          End Try
         End If
         ' The handle is closed before the delete, since an open file cannot be removed.
         fhTempFile.Close() 'add release the file
         File.Delete(strScratchFileName) 'delete the file to free space for SSD
-        MsgBox("You may now close this program.  Your drive will do the rest of the work!", MsgBoxStyle.Information, "Trim Sent")
+        If Not Err_Creating_Trim_File Then MsgBox("You may now close this program.  Your drive will do the rest of the work!", MsgBoxStyle.Information, "Trim Sent")
       End If
     End If
   End Sub
