@@ -21,13 +21,13 @@ Public Class SSDTool
   End Sub
 
   Private Sub cboDrives_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDrives.SelectedIndexChanged
-    Dim blnWriteCache As Integer
+    Dim intWriteCache As Integer
     CheckAlignment()
 
     ' The first two characters are the drive letter and colon, so "C:\" gives "C:". GetCache
     ' answers -1 on error, which hides the label.
-    blnWriteCache = Cache.GetCache(Strings.Left(cboDrives.Text, 2))
-    Select Case blnWriteCache
+    intWriteCache = Cache.GetCache(Strings.Left(cboDrives.Text, 2))
+    Select Case intWriteCache
       Case -1 'Error
         lblCache.Visible = False
         Exit Select
