@@ -30,17 +30,14 @@ Public Class SSDTool
     Select Case intWriteCache
       Case -1 'Error
         lblCache.Visible = False
-        Exit Select
       Case 0 'Disabled
         lblCache.Text = "Write cache disabled"
         lblCache.ForeColor = Color.Red
         lblCache.Visible = True
-        Exit Select
       Case 1 'Enabled
         lblCache.Text = "Write cache enabled"
         lblCache.ForeColor = Color.Green
         lblCache.Visible = True
-        Exit Select
     End Select
 
   End Sub
